@@ -253,7 +253,7 @@ Public Class frmMain
 
     ''' <summary>
     ''' The registry flag and the sign-in task are set only if applying the current picture
-    ''' succeeded. The task runs this executable with the argument "1".
+    ''' succeeded. The task runs this executable with the argument "-silence".
     ''' </summary>
     Private Sub BIAutoChange_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) _
         Handles AutoChangeItem.Click
@@ -261,7 +261,7 @@ Public Class frmMain
         Try
             If SetNewBackground(False) Then
                 _RegUctls.IsStartupRegistered = True
-                If W7MPCL.TaskScheduler.CreateTaskOnLog(My.Application.Info.Title, Application.ExecutablePath, "1") Then
+                If W7MPCL.TaskScheduler.CreateTaskOnLog(My.Application.Info.Title, Application.ExecutablePath, "-silence") Then
                     MessageBox.Show("Nach der Anmeldung   wird das Logonbackground automatisch ausgetauscht!",
                                     My.Application.Info.Title, MessageBoxButtons.OK, MessageBoxIcon.Information)
                 End If

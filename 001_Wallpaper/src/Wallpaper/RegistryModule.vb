@@ -5,6 +5,15 @@ Imports W7MPCL
 Namespace Wallpaper
 
     Module RegistryModule
+        ' Names of the registry values that hold the settings.
+        Public Const TSize As String = "TSize"
+        Public Const ImageView As String = "ImageView"
+        Public Const RendererSet As String = "RendererSet"
+        Public Const FileIndex As String = "FileIndex"
+        Public Const CurrentFile As String = "CurrentFile"
+        Public Const AutoChange As String = "AutoChange"
+        Public Const FormatDate As String = "FormatDate"
+
 
         Public Class StartupSettings
             Private regOBJ As RegistryKey
