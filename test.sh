@@ -8,4 +8,4 @@ runner="${NUGET_PACKAGES:-$HOME/.nuget/packages}/xunit.runner.console/2.9.3/tool
 HOME=$(mktemp -d)
 export HOME MONO_REGISTRY_PATH="$HOME/registry" MONO_IOMAP=all ALSA_CONFIG_PATH="$PWD/stubs/alsa/asound.conf"
 cd bin
-xvfb-run -a -s "-screen 0 1024x768x24" mono "$runner" Tests.exe
+xvfb-run -a -s "-screen 0 1024x768x24" mono "$runner" Tests.exe -noshadow
