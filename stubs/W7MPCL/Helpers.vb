@@ -42,6 +42,8 @@ End Class
 Public Class ComboBoxSetting
     ''' <summary>Binds the list, so that SelectedValue is the chosen item.</summary>
     Public Shared Sub AddDataToComboBox(ByVal combo As ComboBox, ByVal list As ArrayList)
+        ' A list is bound only through a binding context; a box not yet on a form has none.
+        If combo.BindingContext Is Nothing Then combo.BindingContext = New BindingContext()
         combo.DataSource = list
     End Sub
 
