@@ -211,6 +211,12 @@ Public Class MonitorShutdownTests
     End Sub
 
     <Fact>
+    Public Sub LicenceEndsMonitorShutdownAtStart()
+        W7MPCL.MyClsDetermineRegister.Answer = "Expired"
+        Assert.Equal(0, Run("MonitorShutdown.exe", "").Code)
+    End Sub
+
+    <Fact>
     Public Sub M5_CloseButtonClosesTheWindow()
         Monitor.btnClose.PerformClick()
         Assert.True(Monitor.IsDisposed)
