@@ -23,7 +23,7 @@ Partial Public Class ImageListView
 
     Public Sub New()
         _items = New ImageListViewItemCollection(Me)
-        _selectedItems = New ImageListViewSelectedItemCollection(Me)
+        _selectedItems = New ImageListViewSelectedItemCollection(MyBase.SelectedItems)
         OwnerDraw = True
         DoubleBuffered = True
         FullRowSelect = True
@@ -63,12 +63,6 @@ Partial Public Class ImageListView
     Friend ReadOnly Property BaseItems As ListViewItemCollection
         Get
             Return MyBase.Items
-        End Get
-    End Property
-
-    Friend ReadOnly Property BaseSelectedItems As SelectedListViewItemCollection
-        Get
-            Return MyBase.SelectedItems
         End Get
     End Property
 

@@ -2,27 +2,47 @@
 
 Partial Public Class ImageListView
 
-    ''' <summary>The items of an ImageListView.</summary>
-    Public Class ImageListViewItemCollection
+    ''' <summary>The selected items of an ImageListView; also what its item collection reads.</summary>
+    Public Class ImageListViewSelectedItemCollection
         Implements IEnumerable(Of ImageListViewItem)
 
-        Private ReadOnly _owner As ImageListView
+        Private ReadOnly _list As IList
 
-        Friend Sub New(ByVal owner As ImageListView)
-            _owner = owner
+        Friend Sub New(ByVal list As IList)
+            _list = list
         End Sub
 
         Public ReadOnly Property Count As Integer
             Get
-                Return _owner.BaseItems.Count
+                Return _list.Count
             End Get
         End Property
 
         Default Public ReadOnly Property Item(ByVal index As Integer) As ImageListViewItem
             Get
-                Return CType(_owner.BaseItems(index), ImageListViewItem)
+                Return CType(_list(index), ImageListViewItem)
             End Get
         End Property
+
+        Public Function GetEnumerator() As IEnumerator(Of ImageListViewItem) Implements IEnumerable(Of ImageListViewItem).GetEnumerator
+            Return _list.Cast(Of ImageListViewItem)().ToList().GetEnumerator()
+        End Function
+
+        Private Function GetEnumeratorUntyped() As IEnumerator Implements IEnumerable.GetEnumerator
+            Return GetEnumerator()
+        End Function
+    End Class
+
+    ''' <summary>The items of an ImageListView.</summary>
+    Public Class ImageListViewItemCollection
+        Inherits ImageListViewSelectedItemCollection
+
+        Private ReadOnly _owner As ImageListView
+
+        Friend Sub New(ByVal owner As ImageListView)
+            MyBase.New(owner.BaseItems)
+            _owner = owner
+        End Sub
 
         ''' <summary>Adds a file by its full path.</summary>
         Public Sub Add(ByVal fileName As String)
@@ -47,44 +67,5 @@ Partial Public Class ImageListView
             _owner.BaseItems.Remove(item)
             item.ClearThumbnail()
         End Sub
-
-        Public Function GetEnumerator() As IEnumerator(Of ImageListViewItem) Implements IEnumerable(Of ImageListViewItem).GetEnumerator
-            Return _owner.BaseItems.Cast(Of ImageListViewItem)().ToList().GetEnumerator()
-        End Function
-
-        Private Function GetEnumeratorUntyped() As IEnumerator Implements IEnumerable.GetEnumerator
-            Return GetEnumerator()
-        End Function
-    End Class
-
-    ''' <summary>The selected items of an ImageListView.</summary>
-    Public Class ImageListViewSelectedItemCollection
-        Implements IEnumerable(Of ImageListViewItem)
-
-        Private ReadOnly _owner As ImageListView
-
-        Friend Sub New(ByVal owner As ImageListView)
-            _owner = owner
-        End Sub
-
-        Public ReadOnly Property Count As Integer
-            Get
-                Return _owner.BaseSelectedItems.Count
-            End Get
-        End Property
-
-        Default Public ReadOnly Property Item(ByVal index As Integer) As ImageListViewItem
-            Get
-                Return CType(_owner.BaseSelectedItems(index), ImageListViewItem)
-            End Get
-        End Property
-
-        Public Function GetEnumerator() As IEnumerator(Of ImageListViewItem) Implements IEnumerable(Of ImageListViewItem).GetEnumerator
-            Return _owner.BaseSelectedItems.Cast(Of ImageListViewItem)().ToList().GetEnumerator()
-        End Function
-
-        Private Function GetEnumeratorUntyped() As IEnumerator Implements IEnumerable.GetEnumerator
-            Return GetEnumerator()
-        End Function
     End Class
 End Class
