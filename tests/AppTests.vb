@@ -7,7 +7,7 @@
 Public Class AppTests
     Implements IDisposable
 
-    Private Const Title As String = "Wallpaper - Logon Background Changer"
+    Private Const Title As String = "Wallpaper - Sign-in Picture List"
     ' The sign-in background folder under Mono with MONO_IOMAP=all; made for the test if missing.
     Private Const Backgrounds As String = "/oobe/info/backgrounds"
     Private ReadOnly MadeBackgrounds As Boolean = Not Directory.Exists("/oobe")
@@ -18,7 +18,7 @@ Public Class AppTests
 
     Public Sub New()
         W7MPCL.MyClsDetermineRegister.Answer = "Registered"
-        Registry.CurrentUser.DeleteSubKeyTree("Software\Logon Tools", False)
+        Registry.CurrentUser.DeleteSubKeyTree("Software\In-House", False)
         W7MPCL.TaskScheduler.DeleteTask(Title)
         Settings = New Wallpaper.RegistryModule.StartupSettings()
         Settings.IsStartupRegistered = False

@@ -14,7 +14,6 @@ Namespace Wallpaper
         Public Const AutoChange As String = "AutoChange"
         Public Const FormatDate As String = "FormatDate"
 
-
         Public Class StartupSettings
             Private regOBJ As RegistryKey
             Private RegistrySoftwarePath As String
