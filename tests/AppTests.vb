@@ -50,6 +50,15 @@ Public Class AppTests
         Return file
     End Function
 
+    ''' <summary>Bing Desktop in the temporary home, with pictures in its theme folders.</summary>
+    Private Sub InstallBingDesktop(ParamArray ByVal themePictures() As String)
+        Dim desktop As String = Path.Combine(Bing, "BingDesktop")
+        File.WriteAllText(Picture("BingDesktop.exe", desktop), "")
+        For Each name As String In themePictures
+            Picture("themes/" & name, desktop)
+        Next
+    End Sub
+
     ''' <summary>Stores pictures a, b (missing) and c, as an earlier run left them.</summary>
     Private Function Stored() As String()
         Dim files() As String = {Picture("a.png"), Path.Combine(Pictures, "b.png"), Picture("c.png")}
@@ -168,10 +177,7 @@ Public Class AppTests
         Dim main As LogonBackgroundChanger.frmMain = Open()
         Assert.Equal({"Bing Desktop wurde nicht gefunden. Bitte installieren Sie zuerst Bing Desktop!"},
                      Answering(DialogResult.OK, Sub() main.AddBingImagesItem.PerformClick()))
-        Dim desktop As String = Path.Combine(Bing, "BingDesktop")
-        File.WriteAllText(Picture("BingDesktop.exe", desktop), "")
-        Picture("themes/one/a.jpg", desktop)
-        Picture("themes/two/sub/b.png", desktop)
+        InstallBingDesktop("one/a.jpg", "two/sub/b.png")
         Assert.Empty(Answering(DialogResult.OK, Sub() main.AddBingImagesItem.PerformClick()))
         Assert.Equal({"a.jpg", "b.png"}, Names(main))
         Assert.Equal(2, StoredList().Length)
@@ -319,9 +325,7 @@ Public Class AppTests
         Stored()
         Settings(Wallpaper.CurrentFile) = "Random"
         Settings(Wallpaper.AutoChange) = "True"
-        Dim desktop As String = Path.Combine(Bing, "BingDesktop")
-        File.WriteAllText(Picture("BingDesktop.exe", desktop), "")
-        Picture("themes/one/bing.jpg", desktop)
+        InstallBingDesktop("one/bing.jpg")
         Assert.Equal(0, Run("Tests.exe", "-silence").Code)
         Assert.InRange(CInt(Settings(Wallpaper.FileIndex)), 0, 1)
         Assert.Contains(StoredList(), Function(name) name.EndsWith("bing.jpg"))
