@@ -7,7 +7,7 @@
 Public Class AppTests
     Implements IDisposable
 
-    Private Const Title As String = "Wallpaper - Sign-in Picture List"
+    Private Const Title As String = "Wallpaper - Sign in Picture List"
     ' The sign-in background folder under Mono with MONO_IOMAP=all; made for the test if missing.
     Private Const Backgrounds As String = "/oobe/info/backgrounds"
     Private ReadOnly MadeBackgrounds As Boolean = Not Directory.Exists("/oobe")
@@ -83,8 +83,9 @@ Public Class AppTests
         Return main.ImageBrowser.Items.Cast(Of Manina.Windows.Forms.ImageListViewItem)().Select(Function(item) item.Text).OrderBy(Function(name) name).ToArray()
     End Function
 
-    Private Function Header(ByVal main As LogonBackgroundChanger.frmMain) As String
-        Return DirectCast(main.CurrentBackgroundLabel.Tag, DevComponents.DotNetBar.SuperTooltipInfo).HeaderText
+    ''' <summary>What the form's tooltip shows on the current sign-in picture label.</summary>
+    Private Function Tooltip(ByVal main As LogonBackgroundChanger.frmMain) As DevComponents.DotNetBar.SuperTooltipInfo
+        Return DirectCast(PrivateField(main.InfoTooltip, "tips"), Dictionary(Of ToolStripItem, DevComponents.DotNetBar.SuperTooltipInfo))(main.CurrentBackgroundLabel)
     End Function
 
     <Theory>
@@ -102,7 +103,7 @@ Public Class AppTests
         Assert.Equal("Ausgewählte Datei: " & Pictures & "\" & selected, main.SelectedFileLabel.Text)
         Assert.True(main.AutoChangeItem.Enabled AndAlso main.SetAsBackgroundItem.Enabled AndAlso main.PreviewItem.Enabled AndAlso main.RemoveItem.Enabled)
         Assert.False(main.StopItem.Enabled OrElse main.RestoreItem.Enabled)
-        Assert.Equal("Kein aktuelles Bild vorhanden", Header(main))
+        Assert.Equal("Kein aktuelles Bild vorhanden", Tooltip(main).HeaderText)
         Assert.Equal(Manina.Windows.Forms.View.Details, main.ImageBrowser.View)
     End Sub
 
@@ -115,8 +116,8 @@ Public Class AppTests
         Dim main As LogonBackgroundChanger.frmMain = Open()
         Assert.True(main.StopItem.Enabled AndAlso main.RestoreItem.Enabled)
         Assert.False(main.AutoChangeItem.Enabled)
-        Assert.Equal("Aktuelles Bild", Header(main))
-        Assert.NotNull(DirectCast(main.CurrentBackgroundLabel.Tag, DevComponents.DotNetBar.SuperTooltipInfo).BodyImage)
+        Assert.Equal("Aktuelles Bild", Tooltip(main).HeaderText)
+        Assert.NotNull(Tooltip(main).BodyImage)
     End Sub
 
     <Fact>
@@ -305,13 +306,14 @@ Public Class AppTests
         Assert.False(W7MPCL.TaskScheduler.TaskExist(Title, False, ""))
         Assert.Empty(Directory.GetFiles(Backgrounds))
         Assert.False(main.RestoreItem.Enabled)
-        Assert.Equal("Kein aktuelles Bild vorhanden", Header(main))
+        Assert.Equal("Kein aktuelles Bild vorhanden", Tooltip(main).HeaderText)
     End Sub
 
     ''' <summary>The hidden run as the sign-in task starts it; Bing Desktop is missing, and nothing asks.</summary>
     <Theory>
     <InlineData("0", "1")>
     <InlineData("1", "0")>
+    <InlineData("5", "0")>
     Public Sub W2_HiddenRunMovesTheIndexOnInOrder(ByVal before As String, ByVal after As String)
         Stored()
         Settings(Wallpaper.FileIndex) = before

@@ -47,7 +47,7 @@ Public Class SuperTooltip
     ''' <summary>Seconds the tooltip stays; 0 keeps it until the mouse leaves.</summary>
     Public Property TooltipDuration As Integer = 20
 
-    ''' <summary>Gives the item a tooltip (Nothing takes it away); the info is kept in the item's Tag too.</summary>
+    ''' <summary>Gives the item a tooltip (Nothing takes it away).</summary>
     Public Sub SetSuperTooltip(ByVal item As ToolStripItem, ByVal info As SuperTooltipInfo)
         If Not Me.tips.ContainsKey(item) Then
             AddHandler item.MouseEnter, AddressOf Me.Item_MouseEnter
@@ -55,7 +55,6 @@ Public Class SuperTooltip
             AddHandler item.MouseLeave, AddressOf Me.Item_MouseLeave
         End If
         Me.tips(item) = info
-        item.Tag = info
     End Sub
 
     Private Sub Item_MouseEnter(ByVal sender As Object, ByVal e As EventArgs)

@@ -511,10 +511,11 @@ Public Class frmMain
         End If
         If count > 0 Then
             ' An empty CurrentFile setting steps through the list in order and wraps; any other
-            ' value picks at random. Example: count 3 and index 2 gives 3, which wraps to 0.
+            ' value picks at random. Example: count 3 and index 2 gives 3, which wraps to 0, as
+            ' does a saved index already past the end.
             If ImagePath = "" Then
                 CurrentFileIndex += 1
-                If CurrentFileIndex = count Then
+                If CurrentFileIndex >= count Then
                     CurrentFileIndex = 0
                 End If
             Else
