@@ -140,7 +140,7 @@ Public Class MonitorShutdownTests
 
     <Fact>
     Public Sub M2_ApplicationUsingProcessorTimeKeepsItFromRunning()
-        ' Mono reads the processor time of its own process only, so the test watches itself.
+        ' Mono reads 0 for the processor time of a process that it started itself, so the test watches itself.
         Watch(Process.GetCurrentProcess())
         Assert.Equal("", RunOut(2))
         Assert.Matches("^xunit Processor Time: [1-9]", Monitor.TSSLTotalProcessorTime.Text)

@@ -55,19 +55,23 @@ Public Class ShutDownCommandTests
     End Sub
 
     ''' <summary>
-    ''' Once hidden, the balloon's links show no more, and the action still comes.
+    ''' Once hidden, while the countdown still runs, the balloon's links show no more, and the
+    ''' action still comes. xdotool does not match the name Mono gives the close button (×), so it
+    ''' is clicked at its place above and right of Abort.
     ''' </summary>
     <Theory>
     <InlineData("I Known", 60, 20)>
-    <InlineData(ChrW(&HD7), 10, 9)>
-    Public Sub S1_HidingTheBalloonKeepsTheAction(ByVal hideBy As String, ByVal x As Integer, ByVal y As Integer)
-        Dim hidden As Boolean
-        Dim result = Run("ShutDownCommand.exe", """logoff"" 4", Sub()
-                                                                  ClickOn(hideBy, x, y)
+    <InlineData("Abort", 204, -80)>
+    Public Sub S1_HidingTheBalloonKeepsTheAction(ByVal window As String, ByVal x As Integer, ByVal y As Integer)
+        Dim hiddenWhileCounting As Boolean
+        Dim watch As Stopwatch = Stopwatch.StartNew()
+        Dim result = Run("ShutDownCommand.exe", """logoff"" 5", Sub()
+                                                                  ClickOn(window, x, y)
                                                                   Threading.Thread.Sleep(500)
-                                                                  hidden = Not Shows("Abort")
+                                                                  ' The action comes no sooner than 5 seconds after the start.
+                                                                  hiddenWhileCounting = Not Shows("Abort") AndAlso watch.Elapsed.TotalSeconds < 5
                                                               End Sub)
-        Assert.True(hidden)
+        Assert.True(hiddenWhileCounting)
         Assert.Equal("ExitWindows LogOff force=True", result.Output.Trim())
     End Sub
 

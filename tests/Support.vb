@@ -81,9 +81,9 @@ Public Module Support
         Return Xdotool("search --onlyvisible --name ""^" & text & "$""")
     End Function
 
-    ''' <summary>Clicks at x, y in the window with that text, once it shows; under Mono each control is one.</summary>
+    ''' <summary>Clicks at x, y from the window with that text, once it shows; under Mono each control is one.</summary>
     Public Sub ClickOn(ByVal text As String, ByVal x As Integer, ByVal y As Integer)
-        Xdotool("search --sync --onlyvisible --name ""^" & text & "$"" mousemove --window %1 " & x & " " & y & " click 1")
+        Xdotool("search --sync --onlyvisible --name ""^" & text & "$"" mousemove --window %1 -- " & x & " " & y & " click 1")
     End Sub
 
     ''' <summary>What the code prints to the console meanwhile.</summary>
