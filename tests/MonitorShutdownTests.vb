@@ -70,9 +70,10 @@ Public Class MonitorShutdownTests
 
     ''' <summary>
     ''' Lets the seconds passed go by (moves the start back; the tests set one minute) and runs the watch, calling during on the
-    ''' way, until it starts ShutDownCommand.exe or the seconds are over; then shows the window,
-    ''' stops watching and returns what ShutDownCommand.exe printed. Programs started meanwhile
-    ''' write where this process's standard output goes.
+    ''' way, until it starts ShutDownCommand.exe or the seconds are over, and two seconds more once
+    ''' it starts, so that a second start shows; then shows the window, stops watching and returns
+    ''' what ShutDownCommand.exe printed. Programs started meanwhile write where this process's
+    ''' standard output goes.
     ''' </summary>
     Private Function RunOut(ByVal seconds As Double, Optional ByVal during As Action = Nothing, Optional ByVal passed As Integer = 60) As String
         Dim file As String = Path.GetTempFileName()
@@ -84,10 +85,10 @@ Public Class MonitorShutdownTests
         Try
             boxes = Answering(DialogResult.OK, Sub()
                                                    SetPrivateField(Monitor, "StartMonitorTime", Date.Now.AddSeconds(-passed))
-                                                   Pump(Function()
-                                                            If during IsNot Nothing Then during()
-                                                            Return ShutDownCommandRuns()
-                                                        End Function, seconds)
+                                                   If Pump(Function()
+                                                               If during IsNot Nothing Then during()
+                                                               Return ShutDownCommandRuns()
+                                                           End Function, seconds) Then Pump(Function() False, 2)
                                                End Sub)
             Monitor.MIShow.PerformClick()
             If Monitor.btnOK.Text = "Stop" Then Monitor.btnOK.PerformClick()
@@ -136,6 +137,19 @@ Public Class MonitorShutdownTests
         Assert.True(Monitor.NotifyIcon1.Visible)
         Assert.Equal("Status: Watching", Monitor.TSSLStatus.Text)
         Assert.Equal("ExitWindows PowerOff force=True", RunOut(5).Trim())
+    End Sub
+
+    <Fact>
+    Public Sub M2_ApplicationThatRestsAfterUsingProcessorTimeRunsShutDownCommand()
+        ' Mono reads the processor time of a process that it did not start itself, so a shell starts this one.
+        Dim shell As Process = Process.Start(New ProcessStartInfo("/bin/sh", "-c ""(sleep 2; i=0; while [ $i -lt 200000 ]; do i=$((i+1)); done; exec sleep 30) & echo $!; wait""") With {.UseShellExecute = False, .RedirectStandardOutput = True})
+        Dim rests As Process = Process.GetProcessById(CInt(shell.StandardOutput.ReadLine()))
+        Monitor.btnRefresh.PerformClick()
+        Watch(rests)
+        Pump(Function() IO.File.ReadAllText("/proc/" & rests.Id & "/comm").Trim() = "sleep", 20)
+        Pump(Function() False, 1)
+        Assert.Equal("ExitWindows PowerOff force=True", RunOut(5).Trim())
+        rests.Kill()
     End Sub
 
     <Fact>

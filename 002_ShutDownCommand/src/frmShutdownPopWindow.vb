@@ -24,10 +24,10 @@ Public Class frmShutdownPopWindow
     Private Sub Timer1_Tick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Timer1.Tick
         ' Off during the tick and back on at the end, so ticks never overlap.
         Me.Timer1.Enabled = False
-        ' The label holds the countdown. Start at 1 or more, since only an exact 0 triggers the
-        ' action.
+        ' The label holds the countdown. It triggers the action at 0, or at the first tick from a
+        ' start at 0 or below.
         Me.lblRemainSec.Text = CInt(Me.lblRemainSec.Text) - 1
-        If CInt(Me.lblRemainSec.Text) = 0 Then
+        If CInt(Me.lblRemainSec.Text) <= 0 Then
             ' Compared in lower case. An unmatched type does nothing, but End still ends the
             ' process.
             Select Case Me.STType.ToLower

@@ -103,7 +103,7 @@ Public Class frmMain
 
         ' The baseline is only needed on the application tab. objProcess is set here because btnOK
         ' is enabled only after a list item has been selected.
-        If tcCondition.SelectedTab Is tcCondition.TabPages.Item(0) Then StartTotalProcessorTime = objProcess.TotalProcessorTime
+        If tcCondition.SelectedTab Is tcCondition.TabPages.Item(0) AndAlso Not objProcess.HasExited Then StartTotalProcessorTime = objProcess.TotalProcessorTime
 
         TSSLStatus.Text = "Status: Watching"
         Me.Hide()
@@ -128,6 +128,10 @@ Public Class frmMain
 
     Private Sub btnRefresh_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnRefresh.Click
         livPrograms.Items.Clear()
+        ' Keeps only the default image at index 0; the icons are added again.
+        For i As Integer = ILFile.Images.Count - 1 To 1 Step -1
+            ILFile.Images.RemoveAt(i)
+        Next
         GetAllApplication()
     End Sub
 
@@ -143,7 +147,12 @@ Public Class frmMain
                 ' why the filter lists some names without it.
                 ListStringArray(0) = objProcess.MainModule.ModuleName
             Catch ex As Exception
-                ListStringArray(0) = objProcess.ProcessName
+                ' A process that has exited meanwhile has no name to read either, and is left out.
+                Try
+                    ListStringArray(0) = objProcess.ProcessName
+                Catch
+                    Continue For
+                End Try
 
             End Try
 
@@ -212,7 +221,9 @@ Public Class frmMain
                 btnOK.Enabled = False
             End If
         Catch ex As Exception
-            Reset()
+            MessageBox.Show(ex.Message)
+            ResetStatus()
+            btnOK.Enabled = False
         End Try
     End Sub
 
@@ -226,14 +237,20 @@ Public Class frmMain
         Timer1.Enabled = False
         Try
             If tcCondition.SelectedTab Is tcCondition.TabPages.Item(0) Then
-                ' The baseline is the processor time taken when Watch was pressed, so any CPU time
-                ' used since then keeps this false.
-                If blnStart = True AndAlso objProcess.TotalProcessorTime = StartTotalProcessorTime AndAlso Date.Now.Subtract(StartMonitorTime).TotalMinutes >= Convert.ToDouble(nudMonitorApplication.Value) Then
+                ' The baseline is the processor time last read, so any CPU time used since then
+                ' keeps this false. An application that has exited uses none.
+                If blnStart = True AndAlso (objProcess.HasExited OrElse objProcess.TotalProcessorTime = StartTotalProcessorTime) AndAlso Date.Now.Subtract(StartMonitorTime).TotalMinutes >= Convert.ToDouble(nudMonitorApplication.Value) Then
                     ' The argument is quoted because items such as "Power Off" contain a space.
                     Process.Start("ShutDownCommand.exe", """" & cboShutdownType.Text & """")
-                Else
+                    ResetStatus()
+                ElseIf Not objProcess.HasExited Then
                     ' Split drops the file extension, so "app.exe" shows as "app".
-                    TSSLTotalProcessorTime.Text = livPrograms.SelectedItems.Item(0).Text.Split(".")(0) & " Processor Time: " & (objProcess.TotalProcessorTime.TotalSeconds).ToString
+                    If livPrograms.SelectedItems.Count > 0 Then TSSLTotalProcessorTime.Text = livPrograms.SelectedItems.Item(0).Text.Split(".")(0) & " Processor Time: " & (objProcess.TotalProcessorTime.TotalSeconds).ToString
+                    ' CPU time used since the baseline starts the count again from a new baseline.
+                    If objProcess.TotalProcessorTime <> StartTotalProcessorTime Then
+                        StartTotalProcessorTime = objProcess.TotalProcessorTime
+                        StartMonitorTime = Date.Now
+                    End If
                 End If
 
                 If blnStart = True Then
@@ -248,6 +265,7 @@ Public Class frmMain
             ElseIf tcCondition.SelectedTab Is tcCondition.TabPages.Item(1) Then
                 If blnStart = True AndAlso Date.Now.Subtract(StartMonitorTime).TotalMinutes >= Convert.ToDouble(nudTotalCPUTime.Value) Then
                     Process.Start("ShutDownCommand.exe", """" & cboShutdownType.Text & """")
+                    ResetStatus()
                 Else
                     ' The processor counter stays within 0–100, so it fits a Byte. CByte rounds,
                     ' so 4.6 becomes 5.

@@ -536,13 +536,14 @@ Public Class frmMain
             ' applied rather than the list selection.
             Dim bgfilename = Environment.SystemDirectory + "\oobe\info\backgrounds\backgroundDefault.jpg"
             If IO.File.Exists(bgfilename) Then
-                Dim fs As IO.FileStream = New IO.FileStream(bgfilename, IO.FileMode.Open, IO.FileAccess.Read)
-                Dim original As System.Drawing.Image = System.Drawing.Image.FromStream(fs)
-                Dim tmpimg As System.Drawing.Image = original.GetThumbnailImage(400, 300, Nothing, IntPtr.Zero)
-                InfoTooltip.SetSuperTooltip(CurrentBackgroundLabel,
-                    New DevComponents.DotNetBar.SuperTooltipInfo("Aktuelles Bild", "", "", tmpimg, Nothing,
-                                                                 CType(18, DevComponents.DotNetBar.eTooltipColor), True, False, New System.Drawing.Size(0, 0)))
-                fs.Close()
+                Using fs As IO.FileStream = New IO.FileStream(bgfilename, IO.FileMode.Open, IO.FileAccess.Read)
+                    Using original As System.Drawing.Image = System.Drawing.Image.FromStream(fs)
+                        Dim tmpimg As System.Drawing.Image = original.GetThumbnailImage(400, 300, Nothing, IntPtr.Zero)
+                        InfoTooltip.SetSuperTooltip(CurrentBackgroundLabel,
+                            New DevComponents.DotNetBar.SuperTooltipInfo("Aktuelles Bild", "", "", tmpimg, Nothing,
+                                                                         CType(18, DevComponents.DotNetBar.eTooltipColor), True, False, New System.Drawing.Size(0, 0)))
+                    End Using
+                End Using
             Else
                 InfoTooltip.SetSuperTooltip(CurrentBackgroundLabel,
                     New DevComponents.DotNetBar.SuperTooltipInfo("Kein aktuelles Bild vorhanden", "", "", Nothing, Nothing,

@@ -87,6 +87,7 @@ Namespace Wallpaper
                         For Each v As String In regOBJ.GetValueNames()
                             result.Add(v)
                         Next
+                        regOBJ.Close()
                         Return result
                     Catch
 
