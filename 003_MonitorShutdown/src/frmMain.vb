@@ -244,11 +244,12 @@ Public Class frmMain
                     Process.Start("ShutDownCommand.exe", """" & cboShutdownType.Text & """")
                     ResetStatus()
                 ElseIf Not objProcess.HasExited Then
+                    Dim UsedProcessorTime As TimeSpan = objProcess.TotalProcessorTime
                     ' Split drops the file extension, so "app.exe" shows as "app".
-                    If livPrograms.SelectedItems.Count > 0 Then TSSLTotalProcessorTime.Text = livPrograms.SelectedItems.Item(0).Text.Split(".")(0) & " Processor Time: " & (objProcess.TotalProcessorTime.TotalSeconds).ToString
+                    If livPrograms.SelectedItems.Count > 0 Then TSSLTotalProcessorTime.Text = livPrograms.SelectedItems.Item(0).Text.Split(".")(0) & " Processor Time: " & (UsedProcessorTime.TotalSeconds).ToString
                     ' CPU time used since the baseline starts the count again from a new baseline.
-                    If objProcess.TotalProcessorTime <> StartTotalProcessorTime Then
-                        StartTotalProcessorTime = objProcess.TotalProcessorTime
+                    If UsedProcessorTime <> StartTotalProcessorTime Then
+                        StartTotalProcessorTime = UsedProcessorTime
                         StartMonitorTime = Date.Now
                     End If
                 End If
