@@ -30,7 +30,7 @@ Public Class frmMain
         End If
 
         Try
-            Dim RegState As [String] = W7MPCL.MyClsDetermineRegister.DetermineRegistered
+            Dim RegState As String = W7MPCL.MyClsDetermineRegister.DetermineRegistered
 
             If RegState <> "Registered" Then
                 ' Any RegState other than "Registered" or "Expired" is shown as the number of days
@@ -246,7 +246,7 @@ Public Class frmMain
                 ElseIf Not objProcess.HasExited Then
                     Dim UsedProcessorTime As TimeSpan = objProcess.TotalProcessorTime
                     ' Split drops the file extension, so "app.exe" shows as "app".
-                    If livPrograms.SelectedItems.Count > 0 Then TSSLTotalProcessorTime.Text = livPrograms.SelectedItems.Item(0).Text.Split(".")(0) & " Processor Time: " & (UsedProcessorTime.TotalSeconds).ToString
+                    If livPrograms.SelectedItems.Count > 0 Then TSSLTotalProcessorTime.Text = livPrograms.SelectedItems.Item(0).Text.Split(".")(0) & " Processor Time: " & UsedProcessorTime.TotalSeconds.ToString
                     ' CPU time used since the baseline starts the count again from a new baseline.
                     If UsedProcessorTime <> StartTotalProcessorTime Then
                         StartTotalProcessorTime = UsedProcessorTime
@@ -293,7 +293,7 @@ Public Class frmMain
                     Dim objLastInput As New LASTINPUTINFO
                     ' GetLastInputInfo requires cbSize to be set to the structure size before the
                     ' call.
-                    objLastInput.cbSize = CType(Runtime.InteropServices.Marshal.SizeOf(objLastInput), UInt32)
+                    objLastInput.cbSize = Runtime.InteropServices.Marshal.SizeOf(objLastInput)
                     objLastInput.dwTime = 0
                     If GetLastInputInfo(objLastInput) Then
                         intLastInputTicks = objLastInput.dwTime
