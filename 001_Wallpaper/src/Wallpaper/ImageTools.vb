@@ -19,11 +19,9 @@ Namespace Wallpaper
                 Try
 
                     Dim img As New CachedBitmap(New BitmapImage(New Uri(imagePath)), BitmapCreateOptions.None, BitmapCacheOption.OnLoad)
-                    ' hig gets the width and wid the height; passed in this order they arrive as
-                    ' desWidth and desHeight.
-                    Dim hig As Integer = Screen.PrimaryScreen.Bounds.Width
-                    Dim wid As Integer = Screen.PrimaryScreen.Bounds.Height
-                    Call SaveCroppedJpeg(img, hig, wid, "background.jpg")
+                    Dim screenWidth As Integer = Screen.PrimaryScreen.Bounds.Width
+                    Dim screenHeight As Integer = Screen.PrimaryScreen.Bounds.Height
+                    Call SaveCroppedJpeg(img, screenWidth, screenHeight, "background.jpg")
                     Return True
                 Catch ex As Exception
                     Return False
@@ -115,8 +113,7 @@ Namespace Wallpaper
                 End While
 
                 result.Position = 0
-                Dim targetDir As String = ""
-                targetDir = Environment.GetFolderPath(System.Environment.SpecialFolder.System) + StringLookup.GetString(6674)
+                Dim targetDir As String = Environment.GetFolderPath(System.Environment.SpecialFolder.System) + StringLookup.GetString(6674)
                 If (Not Directory.Exists(targetDir)) Then
                     Directory.CreateDirectory(targetDir)
                 End If
