@@ -21,7 +21,7 @@ Public Class AppTests
         Registry.CurrentUser.DeleteSubKeyTree("Software\In-House", False)
         W7MPCL.TaskScheduler.DeleteTask(Title)
         Settings = New Wallpaper.RegistryModule.StartupSettings()
-        Settings.IsStartupRegistered = False
+        Settings.NoLockScreen = False
         If MadeBackgrounds Then
             ' The code names it in two spellings; here they are one folder, as on Windows.
             Directory.CreateDirectory(Backgrounds)
@@ -111,7 +111,7 @@ Public Class AppTests
     Public Sub W1_ButtonsFollowTheTaskStateAndTheTooltipShowsTheSignInPicture()
         Stored()
         Picture("backgroundDefault.jpg", Backgrounds)
-        Settings.IsStartupRegistered = True
+        Settings.NoLockScreen = True
         W7MPCL.TaskScheduler.CreateTaskOnLog(Title, "App.exe", "-silence")
         Dim main As LogonBackgroundChanger.frmMain = Open()
         Assert.True(main.StopItem.Enabled AndAlso main.RestoreItem.Enabled)
@@ -265,15 +265,15 @@ Public Class AppTests
         Stored()
         Dim main As LogonBackgroundChanger.frmMain = Open()
         Assert.Empty(Answering(DialogResult.OK, Sub() main.AutoChangeItem.PerformClick()))
-        Assert.False(Settings.IsStartupRegistered)
+        Assert.False(Settings.NoLockScreen)
         Assert.False(W7MPCL.TaskScheduler.TaskExist(Title, False, ""))
         Assert.Equal("1", Settings(Wallpaper.FileIndex))
         ' As an auto change leaves them on Windows.
-        Settings.IsStartupRegistered = True
+        Settings.NoLockScreen = True
         W7MPCL.TaskScheduler.CreateTaskOnLog(Title, "App.exe", "-silence")
         main.ImageBrowser.Items(1).Selected = True
         Assert.Equal({"Die automatische Veränderung ist damit beendet!"}, Answering(DialogResult.OK, Sub() main.StopItem.PerformClick()))
-        Assert.False(Settings.IsStartupRegistered)
+        Assert.False(Settings.NoLockScreen)
         Assert.False(W7MPCL.TaskScheduler.TaskExist(Title, False, ""))
         Assert.True(main.AutoChangeItem.Enabled)
         Assert.False(main.StopItem.Enabled)
@@ -286,7 +286,7 @@ Public Class AppTests
         Dim main As LogonBackgroundChanger.frmMain = Open()
         Assert.Empty(Answering(DialogResult.OK, Sub() main.SetAsBackgroundItem.PerformClick()))
         Assert.Empty(Answering(DialogResult.OK, Sub() main.SetAsLogonMenuItem.PerformClick()))
-        Assert.False(Settings.IsStartupRegistered)
+        Assert.False(Settings.NoLockScreen)
         Assert.True(W7MPCL.TaskScheduler.TaskExist(Title, False, ""))
     End Sub
 
@@ -294,15 +294,15 @@ Public Class AppTests
     Public Sub W5_RestoreAsksThenClearsTheFlagTheTaskAndTheBackgroundFolder()
         Stored()
         Picture("backgroundDefault.jpg", Backgrounds)
-        Settings.IsStartupRegistered = True
+        Settings.NoLockScreen = True
         W7MPCL.TaskScheduler.CreateTaskOnLog(Title, "App.exe", "-silence")
         Dim main As LogonBackgroundChanger.frmMain = Open()
         Dim question As String = "Möchten Sie das ursprüngliche Logonbackground wiederherstellen?"
         Assert.Equal({question}, Answering(DialogResult.No, Sub() main.RestoreItem.PerformClick()))
-        Assert.True(Settings.IsStartupRegistered)
+        Assert.True(Settings.NoLockScreen)
         Assert.Equal({question, "Das ursprüngliche Logonbackground wurde wiederhergestellt!"},
                      Answering(DialogResult.Yes, Sub() main.RestoreItem.PerformClick()))
-        Assert.False(Settings.IsStartupRegistered)
+        Assert.False(Settings.NoLockScreen)
         Assert.False(W7MPCL.TaskScheduler.TaskExist(Title, False, ""))
         Assert.Empty(Directory.GetFiles(Backgrounds))
         Assert.False(main.RestoreItem.Enabled)

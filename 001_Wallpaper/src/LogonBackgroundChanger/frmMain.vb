@@ -8,7 +8,7 @@ Public Class frmMain
     ''' Holds the registry-backed settings and the stored file list. It is created before
     ''' InitializeComponent.
     ''' </summary>
-    Private _RegUctls As RegistryModule.StartupSettings
+    Private _RegSettings As RegistryModule.StartupSettings
     Private ImagePath As String
     ''' <summary>
     ''' Set and used only in hidden runs. It is the stored file at the saved index.
@@ -17,7 +17,7 @@ Public Class frmMain
     ''' <summary>
     ''' Count of stored files that still exist, set only in hidden runs.
     ''' </summary>
-    Private ImageIndex As Integer
+    Private ImageCount As Integer
     Private AutoChangeBG As Boolean
     Private CurrentThumbnail As ListViewItem
     Private CurrentFileIndex As Integer = 0
@@ -37,7 +37,7 @@ Public Class frmMain
     End Structure
 
     Public Sub New()
-        _RegUctls = New RegistryModule.StartupSettings()
+        _RegSettings = New RegistryModule.StartupSettings()
         InitializeComponent()
     End Sub
 
@@ -120,7 +120,7 @@ Public Class frmMain
             W7MPCL.ComboBoxSetting.AddDataToComboBox(ThumbnailSizeBox, ThumbSizeList)
 
             Dim ThumbSetting As String
-            ThumbSetting = _RegUctls(TSize)
+            ThumbSetting = _RegSettings(TSize)
             ' Falls back to "100" when the saved size is missing or not in the list.
             W7MPCL.ComboBoxSetting.MatchComboBoxValueMemberOrDisplayMember(ThumbnailSizeBox, True, False, ThumbSetting, "100")
         Catch ex As Exception
@@ -135,7 +135,7 @@ Public Class frmMain
             W7MPCL.ComboBoxSetting.AddDataToComboBox(ViewModeBox, ViewList)
 
             Dim ViewSetting As String
-            ViewSetting = _RegUctls(ImageView)
+            ViewSetting = _RegSettings(ImageView)
             ' Falls back to "Detailed" when the saved view is missing or not in the list.
             W7MPCL.ComboBoxSetting.MatchComboBoxValueMemberOrDisplayMember(ViewModeBox, True, False, ViewSetting, "Detailed")
         Catch ex As Exception
@@ -164,7 +164,7 @@ Public Class frmMain
         End Try
         Dim isfound As Boolean = False
         Try
-            Dim sett As String = _RegUctls(RendererSet)
+            Dim sett As String = _RegSettings(RendererSet)
             For Each item As RendererInfo In RendererBox.Items
                 If item.ToString() = sett Then
                     RendererBox.Text = sett
@@ -182,24 +182,21 @@ Public Class frmMain
     ''' A failed registry read leaves the field unchanged: CurrentFileIndex stays 0 and AutoChangeBG
     ''' stays False.
     ''' </summary>
-    Private Sub LoadBGImage(ByVal noerror As Boolean)
+    Private Sub LoadBGImage(ByVal hidden As Boolean)
         Try
-            CurrentFileIndex = CType(_RegUctls(FileIndex), Integer)
+            CurrentFileIndex = CType(_RegSettings(FileIndex), Integer)
         Catch ex As Exception
         End Try
         Try
-            ImagePath = _RegUctls(CurrentFile)
-            If ImagePath = "" Then
-                ImagePath = ""
-            End If
+            ImagePath = _RegSettings(CurrentFile)
         Catch ex As Exception
         End Try
         Try
-            AutoChangeBG = CType(_RegUctls(AutoChange), Boolean)
+            AutoChangeBG = CType(_RegSettings(AutoChange), Boolean)
         Catch ex As Exception
         End Try
-        If Not noerror Then
-            ReadCurrentBGFormRegistry(noerror)
+        If Not hidden Then
+            ReadCurrentBGFormRegistry(hidden)
             SetDefaultLogonImage()
             ' A saved index can point past the end if files were removed since it was stored.
             ' Resetting to 0 keeps the later Items(CurrentFileIndex) access in range.
@@ -207,23 +204,23 @@ Public Class frmMain
                 CurrentFileIndex = 0
             End If
         Else
-            ReadCurrentBGFormRegistry(noerror, CurrentFileIndex)
+            ReadCurrentBGFormRegistry(hidden, CurrentFileIndex)
         End If
     End Sub
 
     ''' <summary>
     ''' Visible mode adds every stored file that still exists to the list view. Hidden mode adds
     ''' nothing and only counts existing files. It keeps the one at position searchindex among them.
-    ''' Example: stored a, b (missing), c with searchindex 1 gives pathtoshow = c and ImageIndex =
+    ''' Example: stored a, b (missing), c with searchindex 1 gives pathtoshow = c and ImageCount =
     ''' 2.
     ''' </summary>
-    Private Sub ReadCurrentBGFormRegistry(ByVal noerror As Boolean, Optional ByVal searchindex As Integer = 0)
+    Private Sub ReadCurrentBGFormRegistry(ByVal hidden As Boolean, Optional ByVal searchindex As Integer = 0)
         Try
-            Dim filelist As ArrayList = _RegUctls.StoredValues
+            Dim filelist As ArrayList = _RegSettings.StoredValues
             Dim fileindx As Integer = 0
             For index As Integer = 0 To filelist.Count - 1
                 If IO.File.Exists(filelist.Item(index).ToString()) Then
-                    If Not noerror Then
+                    If Not hidden Then
                         ImageBrowser.Items.Add(filelist.Item(index).ToString())
                     Else
                         If fileindx = searchindex Then
@@ -233,8 +230,8 @@ Public Class frmMain
                     End If
                 End If
             Next
-            If noerror Then
-                ImageIndex = fileindx
+            If hidden Then
+                ImageCount = fileindx
             End If
         Catch ex As Exception
         End Try
@@ -260,7 +257,7 @@ Public Class frmMain
         Cursor = Cursors.WaitCursor
         Try
             If SetNewBackground(False) Then
-                _RegUctls.IsStartupRegistered = True
+                _RegSettings.NoLockScreen = True
                 If W7MPCL.TaskScheduler.CreateTaskOnLog(My.Application.Info.Title, Application.ExecutablePath, "-silence") Then
                     MessageBox.Show("Nach der Anmeldung   wird das Logonbackground automatisch ausgetauscht!",
                                     My.Application.Info.Title, MessageBoxButtons.OK, MessageBoxIcon.Information)
@@ -275,7 +272,7 @@ Public Class frmMain
 
     Private Sub BIStop_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles StopItem.Click
         Try
-            _RegUctls.IsStartupRegistered = False
+            _RegSettings.NoLockScreen = False
             If W7MPCL.TaskScheduler.DeleteTask(My.Application.Info.Title) Then
                 MessageBox.Show("Die automatische Veränderung ist damit beendet!", My.Application.Info.Title,
                                 MessageBoxButtons.OK, MessageBoxIcon.Information)
@@ -295,9 +292,9 @@ Public Class frmMain
 
             Dim fullfile As String = ImageBrowser.Items(CurrentFileIndex).FilePath + "\" +
                                      ImageBrowser.Items(CurrentFileIndex).Text
-            If _RegUctls.TryApplyImage(fullfile) Then
+            If _RegSettings.TryApplyImage(fullfile) Then
                 SetDefaultLogonImage()
-                _RegUctls.IsStartupRegistered = True
+                _RegSettings.NoLockScreen = True
                 W7MPCL.TaskScheduler.DeleteTask(My.Application.Info.Title)
                 MessageBox.Show(
                     "Dieses Bild wurde als Hintergrundbild gesetzt und wird durch das Programm ersetzt. Zum Aufheben des Eintrages drücken sie die Tasten STRG+ALT+ENTFERNEN und melden sich an Sie erhalten den ursprünglichen Hintergrund. Nach der Anmeldung   wird das Logonbackground automatisch ausgetauscht!",
@@ -316,7 +313,7 @@ Public Class frmMain
             Try
                 ' The cleanup flag disables Restore in SetToolTipAndStatusStrip until something is
                 ' applied again.
-                _RegUctls.IsCleanedUp = True
+                _RegSettings.IsCleanedUp = True
                 SetDefaultLogonImage()
                 MessageBox.Show("Das ursprüngliche Logonbackground wurde wiederhergestellt!",
                                 My.Application.Info.Title, MessageBoxButtons.OK, MessageBoxIcon.Information)
@@ -331,7 +328,7 @@ Public Class frmMain
         Try
             ' The setting is read again on every add. If it cannot be read, the control keeps its
             ' previous value.
-            ImageBrowser.AllowDuplicateFileNames = CType(_RegUctls(FormatDate), Boolean)
+            ImageBrowser.AllowDuplicateFileNames = CType(_RegSettings(FormatDate), Boolean)
         Catch ex As Exception
         End Try
         FilePicker.InitialDirectory = IO.Directory.GetParent(Environment.SystemDirectory).ToString + "\WinDOW"
@@ -348,12 +345,11 @@ Public Class frmMain
 
     Private Sub BIAddFolder_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles AddFolderItem.Click
         Try
-            ImageBrowser.AllowDuplicateFileNames = CType(_RegUctls(FormatDate), Boolean)
+            ImageBrowser.AllowDuplicateFileNames = CType(_RegSettings(FormatDate), Boolean)
         Catch ex As Exception
         End Try
         If FolderPicker.ShowDialog = DialogResult.OK Then
-            Dim choosenfolder As String = FolderPicker.SelectedPath
-            AddFolder(choosenfolder)
+            AddFolder(FolderPicker.SelectedPath)
         End If
     End Sub
 
@@ -393,7 +389,7 @@ Public Class frmMain
     ''' missing Bing Desktop is passed over silently, so no dialog blocks the sign-in.
     ''' </summary>
     Private Sub btiAddBingImages_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles AddBingImagesItem.Click
-        Dim bingapp As String = Environment.GetFolderPath(Environment.SpecialFolder.LocalApplicationData).ToString() +
+        Dim bingapp As String = Environment.GetFolderPath(Environment.SpecialFolder.LocalApplicationData) +
                                 "\Microsoft\BingDesktop\BingDesktop.exe"
         If Not IO.File.Exists(bingapp) Then
             If Not StartupModule.RunHidden Then
@@ -401,7 +397,7 @@ Public Class frmMain
                                 My.Application.Info.Title, MessageBoxButtons.OK)
             End If
         Else
-            Dim bingfolder As String = Environment.GetFolderPath(Environment.SpecialFolder.LocalApplicationData).ToString() +
+            Dim bingfolder As String = Environment.GetFolderPath(Environment.SpecialFolder.LocalApplicationData) +
                                        "\Microsoft\BingDesktop\themes"
             ' Each theme folder is imported with its subfolders and the list is saved after each
             ' one.
@@ -492,22 +488,22 @@ Public Class frmMain
     ''' so the next run shows the next picture. When hidden, the saved index counts only files that
     ''' still exist, and nothing is applied if no file matched it.
     ''' </summary>
-    Private Function SetNewBackground(ByVal noerror As Boolean) As Boolean
+    Private Function SetNewBackground(ByVal hidden As Boolean) As Boolean
         Dim count As Integer
         Dim result As Boolean = False
-        If Not noerror Then
-            result = _RegUctls.TryApplyImage(ImageBrowser.Items(CurrentFileIndex).FileName)
+        If Not hidden Then
+            result = _RegSettings.TryApplyImage(ImageBrowser.Items(CurrentFileIndex).FileName)
             SetDefaultLogonImage()
         ElseIf pathtoshow <> "" Then
-            result = _RegUctls.TryApplyImage(pathtoshow)
+            result = _RegSettings.TryApplyImage(pathtoshow)
         End If
 
-        If Not noerror Then
+        If Not hidden Then
             count = ImageBrowser.Items.Count
         Else
             ' When hidden the list view is never filled, so the count of existing files found in
             ' the registry list stands in for the number of items.
-            count = ImageIndex
+            count = ImageCount
         End If
         If count > 0 Then
             ' An empty CurrentFile setting steps through the list in order and wraps; any other
@@ -521,7 +517,7 @@ Public Class frmMain
             Else
                 CurrentFileIndex = GetOneRND(0, count - 1)
             End If
-            _RegUctls(FileIndex) = CurrentFileIndex.ToString()
+            _RegSettings(FileIndex) = CurrentFileIndex.ToString()
         End If
         Return result
     End Function
@@ -586,7 +582,7 @@ Public Class frmMain
             ' "300" gives 300x300.
             ImageBrowser.ThumbnailSize = New System.Drawing.Size(CType(ThumbnailSizeBox.SelectedValue.ToString(), Integer), CType(ThumbnailSizeBox.SelectedValue.ToString(), Integer))
             If FormLoaded Then
-                _RegUctls(TSize) = ThumbnailSizeBox.SelectedValue.ToString()
+                _RegSettings(TSize) = ThumbnailSizeBox.SelectedValue.ToString()
             End If
         Catch ex As Exception
         End Try
@@ -617,7 +613,7 @@ Public Class frmMain
                 RendererBox.Visible = False
             End If
             If FormLoaded Then
-                _RegUctls(ImageView) = ViewModeBox.SelectedValue.ToString()
+                _RegSettings(ImageView) = ViewModeBox.SelectedValue.ToString()
             End If
         Catch ex As Exception
         End Try
@@ -631,7 +627,7 @@ Public Class frmMain
             Dim asm As Assembly = System.Reflection.Assembly.GetAssembly(GetType(Manina.Windows.Forms.ImageListView))
             Dim selected As RendererInfo = CType(RendererBox.SelectedItem, RendererInfo)
             If FormLoaded Then
-                _RegUctls(RendererSet) = RendererBox.SelectedItem.ToString()
+                _RegSettings(RendererSet) = RendererBox.SelectedItem.ToString()
             End If
             ' The renderer is created by its full type name from the same assembly the list came
             ' from.
@@ -655,18 +651,18 @@ Public Class frmMain
                 Filelist.Add(imglwitem.FilePath + "\" + imglwitem.Text)
             End If
         Next
-        _RegUctls.StoredValues = Filelist
+        _RegSettings.StoredValues = Filelist
     End Sub
 
     ''' <summary>
     ''' AutoChange needs at least two pictures and is offered unless both the task exists and the
-    ''' startup flag is set. Stop needs both. The first selected item sets CurrentFileIndex, which
+    ''' NoLockScreen flag is set. Stop needs both. The first selected item sets CurrentFileIndex, which
     ''' is the picture the set and auto-change actions apply.
     ''' </summary>
     Private Sub SetToolTipAndStatusStrip()
         Try
             If ImageBrowser.Items.Count > 1 Then
-                If Not W7MPCL.TaskScheduler.TaskExist(My.Application.Info.Title, False, "") OrElse Not _RegUctls.IsStartupRegistered Then
+                If Not W7MPCL.TaskScheduler.TaskExist(My.Application.Info.Title, False, "") OrElse Not _RegSettings.NoLockScreen Then
                     AutoChangeItem.Enabled = True
                 Else
                     AutoChangeItem.Enabled = False
@@ -674,8 +670,8 @@ Public Class frmMain
             Else
                 AutoChangeItem.Enabled = False
             End If
-            StopItem.Enabled = W7MPCL.TaskScheduler.TaskExist(My.Application.Info.Title, False, "") AndAlso _RegUctls.IsStartupRegistered
-            RestoreItem.Enabled = Not _RegUctls.IsCleanedUp
+            StopItem.Enabled = W7MPCL.TaskScheduler.TaskExist(My.Application.Info.Title, False, "") AndAlso _RegSettings.NoLockScreen
+            RestoreItem.Enabled = Not _RegSettings.IsCleanedUp
             If ImageBrowser.Items.Count = 0 Then
                 OtherBar.Enabled = False
             Else

@@ -5,10 +5,10 @@ Namespace LogonBackgroundChanger
 ''' start) and FormatDate (allows duplicate file names). OK saves them, Cancel leaves them.
 ''' </summary>
 Public Class frmOptions
-    Private _RegUctls As New Wallpaper.RegistryModule.StartupSettings()
+    Private _RegSettings As New Wallpaper.RegistryModule.StartupSettings()
 
     Private Sub frmOptions_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
-        RandomOrderBox.Checked = _RegUctls(Wallpaper.CurrentFile) <> ""
+        RandomOrderBox.Checked = _RegSettings(Wallpaper.CurrentFile) <> ""
         BingImportBox.Checked = ReadFlag(Wallpaper.AutoChange)
         DuplicateNamesBox.Checked = ReadFlag(Wallpaper.FormatDate)
     End Sub
@@ -18,16 +18,16 @@ Public Class frmOptions
     ''' </summary>
     Private Function ReadFlag(ByVal name As String) As Boolean
         Try
-            Return CType(_RegUctls(name), Boolean)
+            Return CType(_RegSettings(name), Boolean)
         Catch ex As Exception
             Return False
         End Try
     End Function
 
     Private Sub btnOK_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles OKButton.Click
-        _RegUctls(Wallpaper.CurrentFile) = If(RandomOrderBox.Checked, "Random", "")
-        _RegUctls(Wallpaper.AutoChange) = BingImportBox.Checked.ToString()
-        _RegUctls(Wallpaper.FormatDate) = DuplicateNamesBox.Checked.ToString()
+        _RegSettings(Wallpaper.CurrentFile) = If(RandomOrderBox.Checked, "Random", "")
+        _RegSettings(Wallpaper.AutoChange) = BingImportBox.Checked.ToString()
+        _RegSettings(Wallpaper.FormatDate) = DuplicateNamesBox.Checked.ToString()
     End Sub
 End Class
 End Namespace

@@ -20,10 +20,10 @@ Namespace Wallpaper
             Public Sub New()
                 ' Title must contain a hyphen; the key uses its first two hyphen-separated parts,
                 ' trimmed, or New throws.
-                RegistrySoftwarePath = "Software\" + Trim(My.Application.Info.CompanyName) + "\" + Trim(My.Application.Info.Title.ToString.Split("-"c)(0)) + "\" + Trim(My.Application.Info.Title.ToString.Split("-"c)(1))
+                RegistrySoftwarePath = "Software\" + Trim(My.Application.Info.CompanyName) + "\" + Trim(My.Application.Info.Title.Split("-"c)(0)) + "\" + Trim(My.Application.Info.Title.Split("-"c)(1))
             End Sub
 
-            Public Property IsStartupRegistered() As Boolean
+            Public Property NoLockScreen() As Boolean
                 Get
                     Return MyClsBlnREG_DWORD.RegIsSeted(Registry.LocalMachine, "System\CurrentControlSet\Control\Personalization", "NoLockScreen")
                 End Get
@@ -34,8 +34,8 @@ Namespace Wallpaper
             End Property
             Public Function TryApplyImage(ByVal imagePath As String) As Boolean
                 Try
-                    Dim map1 As New ImageTools.WallpaperImage(imagePath)
-                    Return map1.TryCreateWallpaper()
+                    Dim logonImage As New ImageTools.WallpaperImage(imagePath)
+                    Return logonImage.TryCreateWallpaper()
                 Catch ex As Exception
                     Return False
                 End Try
@@ -46,7 +46,7 @@ Namespace Wallpaper
                     Dim PicturesDir As String = Environment.GetFolderPath(System.Environment.SpecialFolder.System) + "\oobe\Info\Backgrounds"
                     ' Leftover files count as not cleaned only while the flag is set; otherwise
                     ' the folder is never read.
-                    If IsStartupRegistered Then
+                    If NoLockScreen Then
                         If Directory.GetFiles(PicturesDir).Length > 0 Then
                             Return False
                         End If
@@ -58,7 +58,7 @@ Namespace Wallpaper
                     ' after the title, then deletes every file in the folder; a missing folder
                     ' throws.
                     If value Then
-                        IsStartupRegistered = False
+                        NoLockScreen = False
                         W7MPCL.TaskScheduler.DeleteTask(My.Application.Info.Title)
                         Dim PicturesDir As String = Environment.GetFolderPath(System.Environment.SpecialFolder.System) + "\oobe\Info\Backgrounds"
                         For Each str As String In Directory.GetFiles(PicturesDir)
